@@ -10,6 +10,7 @@ Public Class Form1
     Inherits System.Windows.Forms.Form
 
 #Region " Windows Form Designer generated code "
+    <StructLayout(LayoutKind.Sequential)> _
     Public Class ProcessInfo
         Public Process As Integer
         Public Thread As Integer
@@ -194,7 +195,7 @@ Public Class Form1
 
     Function GetAppPath() As String
         GetAppPath = String.Empty
-        GetAppPath = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+        GetAppPath = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
     End Function
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click

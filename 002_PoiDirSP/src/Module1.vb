@@ -11,8 +11,8 @@ Module Module1
 
 #Region "--------------- WINAPI Declare and Message. -----------------------------"
 
-    Public Declare Function CreateProcess Lib "coredll.Dll" (ByRef strImageName As String, _
-    ByRef strCmdLine As String, _
+    Public Declare Function CreateProcess Lib "coredll.Dll" (ByVal strImageName As String, _
+    ByVal strCmdLine As String, _
     ByVal pProcessAttributes As IntPtr, _
     ByVal pThreadAttributes As IntPtr, _
     ByVal bInheritsHandle As Integer, _
@@ -25,6 +25,7 @@ Module Module1
     ''' <summary>
     ''' Field order matches the Win32 PROCESS_INFORMATION layout that CreateProcess fills in.
     ''' </summary>
+    <StructLayout(LayoutKind.Sequential)> _
     Public Class ProcessInfo
         Public Process As Integer
         Public Thread As Integer
@@ -44,7 +45,7 @@ Module Module1
         Dim s As String = String.Empty
         ' GetDirectoryName returns no trailing separator, so callers add "\" before each file
         ' name.
-        s = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+        s = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
         Return s
     End Function
 #End Region
