@@ -1,0 +1,76 @@
+''' <summary>The jobs of PoiDirSP (002_PoiDirSP): frmMain and the forms of its menu.</summary>
+Public Class PoiDirSPTests
+
+    Private Shared Function Start() As PoiDirSP.frmMain
+        Dim main As PoiDirSP.frmMain = PoiDirSP.My.Forms.frmMain
+        main.Show()
+        Return main
+    End Function
+
+    <Fact>
+    Public Sub S1_StartListsTheShownBouquetsInOrder()
+        App.Reset("Tutti", "Autovelox", "Benzinai")
+        UI.Run(Sub()
+                   Dim main As PoiDirSP.frmMain = Start()
+                   Assert.Equal({"Autovelox", "Benzinai", "Bouquet 3", "Bouquet 4", "Bouquet 5", "Bouquet 6", "Bouquet 7", "Bouquet 8"},
+                                main.lv1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                   Assert.Equal(Color.Tomato, main.lv1.Items(0).BackColor)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub S7_ExitAsksAndOkCloses()
+        App.Reset()
+        Dim main As PoiDirSP.frmMain = Nothing
+        Dim asked = UI.Run(Sub()
+                               main = Start()
+                               main.MenuItem1.PerformClick()
+                           End Sub, DialogResult.OK)
+        Assert.Equal({"Exit from PoiDirSP ?"}, asked)
+        Assert.True(main.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub S2_ActivatingABouquetCopiesItWithBouquet0AndSyncsTheMapBack()
+        App.Reset("Tutti|Base", "Uno|Primo", "Due|Secondo")
+        For Each name As String In {"Base.ov2", "Base.bmp", "Primo.ov2", "Secondo.ov2", "Secondo.bmp"}
+            App.Touch(App.Scaricati, name)
+        Next
+        App.Touch(App.Scaricati, "Newer.ov2", Now.AddDays(-2))
+        App.Touch(App.Map, "Newer.ov2", Now.AddDays(-1))
+        App.Touch(App.Scaricati, "Older.ov2", Now.AddDays(-1))
+        App.Touch(App.Map, "Older.ov2", Now.AddDays(-2))
+        App.Touch(App.Map, "Primo.ov2")
+        Dim asked = UI.Run(Sub()
+                               Dim main As PoiDirSP.frmMain = Start()
+                               main.lv1.FocusedItem = main.lv1.Items(1)
+                               UI.Raise(main.lv1, "OnItemActivate", EventArgs.Empty)
+                           End Sub)
+        Assert.Empty(asked)
+        Assert.Equal({"Base.bmp", "Base.ov2", "Secondo.bmp", "Secondo.ov2"}, App.Files(App.Map))
+        Assert.Equal(Path.Combine(App.Map, "Newer.ov2"), File.ReadAllText(Path.Combine(App.Scaricati, "Newer.ov2")))
+        Assert.Equal(Path.Combine(App.Scaricati, "Older.ov2"), File.ReadAllText(Path.Combine(App.Scaricati, "Older.ov2")))
+    End Sub
+
+    <Fact>
+    Public Sub S4_ConfigMainSavesAndTheMapFolderIsUsedAtOnce()
+        App.Reset()
+        Dim other As String = Path.Combine(App.Folder, "OtherMap")
+        Directory.CreateDirectory(other)
+        UI.Run(Sub()
+                   Dim main As PoiDirSP.frmMain = Start()
+                   main.MenuItem4.PerformClick()
+                   Dim cfg As PoiDirSP.frmCfg = PoiDirSP.My.Forms.frmCfg
+                   cfg.txtTarget.Text = other
+                   cfg.txtUser.Text = "mario"
+                   cfg.MenuItem1.PerformClick()
+                   Assert.Equal(other, PoiDirSP.Module1.mTargetDir)
+               End Sub)
+        Assert.Equal({other, "mario"}, File.ReadAllLines(Path.Combine(App.Folder, "PoiDirCfg.txt")).Take(2))
+        App.CloseForms()
+        UI.Run(Sub()
+                   Start().MenuItem4.PerformClick()
+                   Assert.Equal("mario", PoiDirSP.My.Forms.frmCfg.txtUser.Text)
+               End Sub)
+    End Sub
+End Class

@@ -1,0 +1,96 @@
+''' <summary>The jobs of PoiDir (001_PoiDir): one window, Form1, with its tabs.</summary>
+Public Class PoiDirTests
+
+    Private Shared Function Start() As PoiDir.Form1
+        Dim f As New PoiDir.Form1
+        f.Show()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub P1_StartShowsTheBouquetNamesAndHighlightsTheLastUsed()
+        App.Reset("Tutti", "Autovelox", "Benzinai", "Ristoranti")
+        App.Config(last:=3)
+        UI.Run(Sub()
+                   Dim f As PoiDir.Form1 = Start()
+                   Assert.Equal({"Autovelox", "Benzinai", "Ristoranti", "Bouquet 4"},
+                                {f.Button1.Text, f.Button2.Text, f.Button3.Text, f.Button4.Text})
+                   Assert.Equal(Color.Red, f.PictureBox3.BackColor)
+                   Assert.True(f.Button3.Font.Underline)
+                   Assert.False(f.Button1.Font.Underline)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub P9_ExitAsksAndOkCloses()
+        App.Reset()
+        Dim f As PoiDir.Form1 = Nothing
+        Dim asked = UI.Run(Sub()
+                               f = Start()
+                               f.MenuItem1.PerformClick()
+                           End Sub, DialogResult.OK)
+        Assert.Equal({"Exit from PoiDir ?"}, asked)
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub P5_EliminaDeletesAndCestinaMovesToTrash()
+        App.Reset()
+        For Each name As String In {"A.ov2", "A.bmp", "B.ov2", "B.bmp", "C.ov2"}
+            App.Touch(App.Scaricati, name)
+        Next
+        Dim asked = UI.Run(Sub()
+                               Dim f As PoiDir.Form1 = Start()
+                               f.TabControl1.SelectedIndex = 1
+                               f.ListView1.Items(0).Selected = True
+                               f.MenuItem2.PerformClick()
+                               f.ListView1.Items(0).Selected = True
+                               f.MenuItem3.PerformClick()
+                               Assert.Equal({"C"}, f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                           End Sub, DialogResult.Yes)
+        Assert.Equal({"Vuoi Eliminare A Definitivamente ?", "Vuoi Muovere B nel Cestino ?"}, asked)
+        Assert.Equal({"C.ov2"}, App.Files(App.Scaricati))
+        Assert.Equal({"B.bmp", "B.ov2"}, App.Files(App.Trash))
+    End Sub
+
+    <Fact>
+    Public Sub P7_ConfigIsSavedOnLeavingAndLoadedOnEntering()
+        App.Reset()
+        UI.Run(Sub()
+                   Dim f As PoiDir.Form1 = Start()
+                   f.TabControl1.SelectedIndex = 3
+                   f.txtUser.Text = "mario"
+                   f.txtMaxPoi.Text = "25"
+                   f.TabControl1.SelectedIndex = 0
+               End Sub)
+        Assert.Equal({"mario", "secret", "NO", "Automatica", "25"}, File.ReadAllLines(Path.Combine(App.Folder, "PoiDirCfg.txt")).Skip(1).Take(5))
+        App.CloseForms()
+        UI.Run(Sub()
+                   Dim f As PoiDir.Form1 = Start()
+                   f.TabControl1.SelectedIndex = 3
+                   Assert.Equal("mario", f.txtUser.Text)
+                   Assert.Equal("25", f.txtMaxPoi.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub P8_CestinoMovesAndDeletesTheCheckedItems()
+        App.Reset()
+        For Each name As String In {"A.ov2", "A.bmp", "B.ov2", "C.ov2"}
+            App.Touch(App.Trash, name)
+        Next
+        UI.Run(Sub()
+                   Dim f As PoiDir.Form1 = Start()
+                   f.TabControl1.SelectedIndex = 4
+                   Assert.Equal(File.GetLastWriteTime(Path.Combine(App.Trash, "A.ov2")).ToString(), f.lvTrash.Items(0).SubItems(1).Text)
+                   f.lvTrash.Items(0).Checked = True
+                   f.btTrMove.PerformClick()
+                   Assert.Equal({"A.bmp", "A.ov2"}, App.Files(App.Scaricati))
+                   Assert.Equal({"B", "C"}, f.lvTrash.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                   f.lvTrash.Items(1).Checked = True
+                   f.btTrElimina.PerformClick()
+                   Assert.Equal({"B"}, f.lvTrash.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+               End Sub)
+        Assert.Equal({"B.ov2"}, App.Files(App.Trash))
+    End Sub
+End Class
