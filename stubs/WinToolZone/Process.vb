@@ -11,14 +11,23 @@ Public Class Process
         Dim list As New ProcessCollection
         For Each p As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses()
             Try
+                If IsZombie(p.Id) Then Continue For
                 Dim name As String = p.ProcessName
                 If System.IO.Path.GetExtension(name) = "" Then name &= ".exe"
                 list.Add(New Process With {.ProcessEXE = name, .ProcessID = p.Id})
-            Catch ex As InvalidOperationException
+            Catch
                 ' The process ended while it was being read.
             End Try
         Next
         Return list
+    End Function
+
+    ''' <summary>A process that has ended but that its parent has not reaped yet does not run.</summary>
+    Private Shared Function IsZombie(ByVal id As Integer) As Boolean
+        Dim stat As String = "/proc/" & id & "/stat"
+        If Not System.IO.File.Exists(stat) Then Return False
+        Dim text As String = System.IO.File.ReadAllText(stat)
+        Return text.Substring(text.LastIndexOf(")"c) + 2, 1) = "Z"
     End Function
 
     Public Shared Sub Kill(ByVal processID As Integer)

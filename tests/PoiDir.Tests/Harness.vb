@@ -128,4 +128,9 @@ Public Module App
     Public Function Files(ByVal dir As String) As String()
         Return Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray()
     End Function
+
+    ''' <summary>The ids of the running processes that WinToolZone lists under this name.</summary>
+    Public Function Running(ByVal exe As String) As List(Of Integer)
+        Return WinToolZone.Process.CEProcessList().Where(Function(p) p.ProcessEXE = exe).Select(Function(p) p.ProcessID).ToList()
+    End Function
 End Module

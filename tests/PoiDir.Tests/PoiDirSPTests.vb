@@ -73,4 +73,30 @@ Public Class PoiDirSPTests
                    Assert.Equal("mario", PoiDirSP.My.Forms.frmCfg.txtUser.Text)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub S6_AttivaStartsTheFocusedProgramAndKillEndsEveryOneOfThatName()
+        App.Reset()
+        Dim bin As String = Path.Combine(App.Folder, "TaskmanBin")
+        Directory.CreateDirectory(bin)
+        File.Copy(Path.Combine(App.Folder, "TomTom"), Path.Combine(bin, "PoiTaskTest"), True)
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Dim first As Process = Process.Start(Path.Combine(bin, "PoiTaskTest"))
+        Try
+            UI.Run(Sub()
+                       Start().MenuItem6.PerformClick()
+                       Dim task As PoiDirSP.Taskman = PoiDirSP.My.Forms.Taskman
+                       task.lvTskm.FocusedItem = task.lvTskm.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "PoiTaskTest.exe")
+                       task.MenuItem3.PerformClick()
+                       Assert.Equal(2, App.Running("PoiTaskTest.exe").Count)
+                       task.MenuItem4.PerformClick()
+                   End Sub)
+            Assert.True(first.WaitForExit(5000))
+            Assert.Empty(App.Running("PoiTaskTest.exe"))
+        Finally
+            For Each id As Integer In App.Running("PoiTaskTest.exe")
+                Process.GetProcessById(id).Kill()
+            Next
+        End Try
+    End Sub
 End Class

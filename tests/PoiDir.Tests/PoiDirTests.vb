@@ -93,4 +93,53 @@ Public Class PoiDirTests
                End Sub)
         Assert.Equal({"B.ov2"}, App.Files(App.Trash))
     End Sub
+
+    <Fact>
+    Public Sub P2_StartAsksToCloseARunningTomTomAndYesKillsIt()
+        App.Reset()
+        Dim tomTom As Process = Process.Start(Path.Combine(App.Folder, "TomTom"))
+        Try
+            Dim asked = UI.Run(Sub() Start(), DialogResult.Yes)
+            Assert.Equal({"Tomtom e' Attivo !, Vuoi Chiuderlo ?"}, asked)
+            Assert.True(tomTom.WaitForExit(5000))
+        Finally
+            If Not tomTom.HasExited Then tomTom.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub P3_ButtonCopiesItsBouquetWithBouquet0AndStartsTomTom()
+        App.Reset("Tutti|Base", "Uno|Primo", "Due|Secondo")
+        App.Config(tomTom:=Path.Combine(App.Folder, "TomTom"))
+        For Each name As String In {"Base.ov2", "Base.bmp", "Primo.ov2", "Secondo.ov2", "Secondo.bmp"}
+            App.Touch(App.Scaricati, name)
+        Next
+        App.Touch(App.Map, "Primo.ov2")
+        Dim f As PoiDir.Form1 = Nothing
+        Dim asked = UI.Run(Sub()
+                               f = Start()
+                               f.Button2.PerformClick()
+                           End Sub)
+        Dim started = App.Running("TomTom.exe")
+        For Each id As Integer In started
+            Process.GetProcessById(id).Kill()
+        Next
+        Assert.Empty(asked)
+        Assert.Equal({"Base.bmp", "Base.ov2", "Secondo.bmp", "Secondo.ov2"}, App.Files(App.Map))
+        Assert.Equal("2", File.ReadAllLines(Path.Combine(App.Folder, "PoiDirCfg.txt")).Last())
+        Assert.Single(started)
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub P3_MissingMapFolderShowsTheMessageAndTheConfigTab()
+        App.Reset()
+        App.Config(map:=Path.Combine(App.Folder, "NoMap"))
+        Dim asked = UI.Run(Sub()
+                               Dim f As PoiDir.Form1 = Start()
+                               f.Button1.PerformClick()
+                               Assert.Equal(3, f.TabControl1.SelectedIndex)
+                           End Sub)
+        Assert.Equal({"Cartella Mappa non Trovata, Controllare Config !"}, asked)
+    End Sub
 End Class
