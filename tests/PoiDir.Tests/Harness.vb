@@ -134,3 +134,40 @@ Public Module App
         Return WinToolZone.Process.CEProcessList().Where(Function(p) p.ProcessEXE = exe).Select(Function(p) p.ProcessID).ToList()
     End Function
 End Module
+
+''' <summary>
+''' The POI web server stand-in on a free port, serving the example data (www) to the user and password
+''' that the tests' PoiDirCfg.txt holds, set as the programs' proxy as http_proxy would.
+''' </summary>
+Public Class Server
+    Implements IDisposable
+    Private ReadOnly Proc As Process
+
+    Public Sub New()
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim port As Integer = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+        free.Stop()
+        Proc = Process.Start(New ProcessStartInfo("mono", "PoiServer.exe www " & port & " user secret") With {.WorkingDirectory = App.Folder, .UseShellExecute = False})
+        For i As Integer = 1 To 100
+            Try
+                Using probe As New Net.Sockets.TcpClient("127.0.0.1", port)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & port)
+    End Sub
+
+    ''' <summary>The example poi.xml, as the last list fetched.</summary>
+    Public Shared Sub CopyList()
+        File.Copy(Path.Combine(App.Folder, "www", "poi.xml"), Path.Combine(App.Folder, "Poi.xml"), True)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Proc.Kill()
+        Proc.WaitForExit()
+    End Sub
+End Class

@@ -99,4 +99,31 @@ Public Class PoiDirSPTests
             Next
         End Try
     End Sub
+
+    <Fact>
+    Public Sub S5_DownloadFetchesTheListThenAutoSelectAndAllGroups()
+        App.Reset()
+        App.Touch(App.Scaricati, "Autovelox.ov2", #1/1/2026#)
+        App.Touch(App.Scaricati, "Tutor.ov2", #12/10/2026#)
+        Using New Server()
+            Dim asked = UI.Run(Sub()
+                                   Start().MenuItem5.PerformClick()
+                                   Dim dn As PoiDirSP.frmDnload = PoiDirSP.My.Forms.frmDnload
+                                   dn.MenuItem3.PerformClick()
+                                   Assert.Equal({"Italia", "Europa"}, dn.cbMappa.Items.Cast(Of String))
+                                   dn.cbGruppo.SelectedItem = "AutoSelect"
+                                   Assert.Equal({"Autovelox fissi 2026-11-20"}, dn.lvPois.Items.Cast(Of ListViewItem).Where(Function(i) i.Checked).Select(Function(i) i.Text))
+                                   dn.MenuItem4.PerformClick()
+                                   Assert.True(File.GetLastWriteTime(Path.Combine(App.Scaricati, "Autovelox.ov2")) > Now.AddMinutes(-1))
+                                   PoiDirSP.My.Forms.frmCfg.cbIcons.Text = "SI"
+                                   dn.cbMappa.SelectedItem = "Europa"
+                                   dn.cbGruppo.SelectedItem = "AllGroups"
+                                   Assert.Equal(2, dn.lvPois.Items.Cast(Of ListViewItem).Where(Function(i) i.Checked).Count())
+                                   dn.MenuItem4.PerformClick()
+                               End Sub)
+            Assert.Empty(asked)
+        End Using
+        Assert.True(File.Exists(Path.Combine(App.Folder, "Poi.xml")))
+        Assert.Equal({"Autovelox.ov2", "Campeggi.bmp", "Campeggi.ov2", "Radar.bmp", "Radar.ov2", "Tutor.ov2"}, App.Files(App.Scaricati))
+    End Sub
 End Class

@@ -142,4 +142,87 @@ Public Class PoiDirTests
                            End Sub)
         Assert.Equal({"Cartella Mappa non Trovata, Controllare Config !"}, asked)
     End Sub
+
+    Private Shared Function Texts(ByVal items As IEnumerable) As String()
+        Return items.Cast(Of Object).Select(Function(i) If(TypeOf i Is ListViewItem, CType(i, ListViewItem).Text, CStr(i))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub P6_ScaricaListaPoiSavesPoiXmlAndFillsMappaAndGruppo()
+        App.Reset()
+        Using New Server()
+            UI.Run(Sub()
+                       Dim f As PoiDir.Form1 = Start()
+                       f.TabControl1.SelectedIndex = 2
+                       f.dlGetList.PerformClick()
+                       Assert.Equal({"Italia", "Europa"}, Texts(f.cbMappa.Items))
+                       Assert.Equal({"Selezionare", "Aggiorna POI", "Nuovi POI", "Sicurezza", "Carburante", "Tutti i POI"}, Texts(f.cbGruppo.Items))
+                   End Sub)
+        End Using
+        Dim saved As New Xml.XmlDocument
+        saved.Load(Path.Combine(App.Folder, "Poi.xml"))
+        Assert.Equal(6, saved.GetElementsByTagName("poi").Count)
+    End Sub
+
+    <Fact>
+    Public Sub P6_GruppoRulesFillTheList()
+        App.Reset()
+        Server.CopyList()
+        App.Touch(App.Scaricati, "Autovelox.ov2", #1/1/2026#)
+        App.Touch(App.Scaricati, "Tutor.ov2", #12/10/2026#)
+        UI.Run(Sub()
+                   Dim f As PoiDir.Form1 = Start()
+                   f.TabControl1.SelectedIndex = 2
+                   Dim shown = Function(group As String)
+                                   f.cbGruppo.SelectedItem = group
+                                   Return f.lvPois.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & If(i.Checked, " +", "")).ToArray()
+                               End Function
+                   Assert.Equal({"Autovelox fissi 2026-11-20", "Tutor 2026-10-05"}, shown("Sicurezza"))
+                   Assert.Equal({"Autovelox fissi 2026-11-20 +"}, shown("Aggiorna POI"))
+                   Assert.Equal({"Benzinai 2026-09-15", "Metano e GPL 2026-12-01"}, shown("Nuovi POI"))
+                   Assert.Equal({"Autovelox fissi 2026-11-20 +", "Tutor 2026-10-05 +", "Benzinai 2026-09-15 +", "Metano e GPL 2026-12-01 +"}, shown("Tutti i POI"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub P6_AvviaDownloadFetchesTheCheckedPoiWithTheConfiguredPassword()
+        App.Reset()
+        App.Config(icons:="SI")
+        Server.CopyList()
+        Using New Server()
+            Dim asked = UI.Run(Sub()
+                                   Dim f As PoiDir.Form1 = Start()
+                                   f.TabControl1.SelectedIndex = 2
+                                   f.cbGruppo.SelectedItem = "Sicurezza"
+                                   f.MenuItem4.PerformClick()
+                                   f.dlGo.PerformClick()
+                                   Assert.Equal({"Autovelox.bmp", "Autovelox.ov2", "Tutor.bmp", "Tutor.ov2"}, App.Files(App.Scaricati))
+                                   f.txtPasswd.Text = "wrong"
+                                   f.cbIcons.Text = "NO"
+                                   f.cbGruppo.SelectedItem = "Carburante"
+                                   f.lvPois.Items(0).Checked = True
+                                   f.dlGo.PerformClick()
+                               End Sub)
+            Assert.Equal({"Problemi nel Download del file: " & App.Folder & "\PoiScaricati\Benzinai.ov2"}, asked)
+            Assert.Equal(4, App.Files(App.Scaricati).Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub P5_PuliziaMovesTheFilesThatPoiXmlDoesNotListToTrash()
+        App.Reset()
+        Server.CopyList()
+        For Each name As String In {"Autovelox.ov2", "Autovelox.bmp", "Vecchio.ov2", "Vecchio.bmp", "Tutor.ov2"}
+            App.Touch(App.Scaricati, name)
+        Next
+        Dim asked = UI.Run(Sub()
+                               Dim f As PoiDir.Form1 = Start()
+                               f.TabControl1.SelectedIndex = 1
+                               f.MenuItem7.PerformClick()
+                               Assert.Equal({"Autovelox", "Tutor"}, Texts(f.ListView1.Items))
+                           End Sub, DialogResult.Yes)
+        Assert.Equal({"Pulizia PoiScaricati, Esegui ?"}, asked)
+        Assert.Equal({"Autovelox.bmp", "Autovelox.ov2", "Tutor.ov2"}, App.Files(App.Scaricati))
+        Assert.Equal({"Vecchio.bmp", "Vecchio.ov2"}, App.Files(App.Trash))
+    End Sub
 End Class
