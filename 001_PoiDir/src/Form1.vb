@@ -77,7 +77,7 @@ Public Class Form1
         '----Splash
         Splash.Size = New Size(240, 320)
         Try
-            Dim bm As New Bitmap(GetAppPath() + "\Splash.jpg")
+            Dim bm As New Bitmap(Path.Combine(GetAppPath(), "Splash.jpg"))
             Splash.Image = CType(bm, Image)
         Catch
         End Try
@@ -125,11 +125,11 @@ Public Class Form1
                 arButtons(occ.ChildNodes(0).InnerText).Text = occ.ChildNodes(1).InnerText
                 If occ.ChildNodes(2).ChildNodes.Count > 0 Then
                     Try
-                        Dim bm As New Bitmap(GetAppPath() + "\PoiScaricati\" + occ.ChildNodes(2).ChildNodes(0).InnerText + ".bmp")
+                        Dim bm As New Bitmap(Path.Combine(GetAppPath(), "PoiScaricati", occ.ChildNodes(2).ChildNodes(0).InnerText + ".bmp"))
                         arIcons(occ.ChildNodes(0).InnerText).Image = CType(bm, Image)
                     Catch ex As Exception
                         Try
-                            Dim bm As New Bitmap(GetAppPath() + "\default.bmp")
+                            Dim bm As New Bitmap(Path.Combine(GetAppPath(), "default.bmp"))
                             arIcons(occ.ChildNodes(0).InnerText).Image = CType(bm, Image)
                         Catch
                         End Try
@@ -295,7 +295,7 @@ Public Class Form1
             occ = XmlList.GetElementsByTagName("Bouquet").Item(j)
             y = occ.ChildNodes(2).ChildNodes.Count
             For k = 0 To y - 1
-                i = Array.BinarySearch(a, occ.ChildNodes(2).ChildNodes.Item(k).InnerText)
+                i = Array.IndexOf(a, occ.ChildNodes(2).ChildNodes.Item(k).InnerText)
                 If i >= 0 Then
                     If j <> nBq Then
                         ListView1.Items(i).SubItems(1).Text = CStr(j)
@@ -325,7 +325,7 @@ Public Class Form1
         Next
     End Sub
 
-    Private Sub ListView1_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListView1.ItemCheck
+    Private Sub ListView1_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles ListView1.ItemChecked
         Dim i As Integer
         Dim nTot As Integer
         Dim occ As XmlNode
@@ -345,7 +345,7 @@ Public Class Form1
 
         i = CheckedCount()
         If (i + nTot) > txtMaxPoi.Text Then
-            ListView1.Items(e.Index).Checked = 0
+            e.Item.Checked = 0
             i = i - 1
             MsgBox("Massimo " & txtMaxPoi.Text & " Pois !!")
         End If

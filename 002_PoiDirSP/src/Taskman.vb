@@ -4,6 +4,7 @@ Public Class Taskman
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         frmMain.Show()
+        Me.Hide()
     End Sub
 
     Public Sub PsList()

@@ -9,6 +9,7 @@ Public Class fmrBq
         MakeList(CurrBouquet)
         frmMain.SetButtons()
         frmMain.Show()
+        Me.Hide()
     End Sub
 
     Public Sub GetFileList()

@@ -4,6 +4,7 @@ Public Class frmCfg
         ' Saving first updates mTargetDir before the main screen is shown.
         SaveData(GetAppPath() & "\PoiDirCfg.txt")
         frmMain.Show()
+        Me.Hide()
     End Sub
 
     'function per il caricamento dati dal file

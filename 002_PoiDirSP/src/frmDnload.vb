@@ -22,6 +22,7 @@ Partial Public Class frmDnload
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         frmMain.Show()
+        Me.Hide()
     End Sub
 
     Public Function LoadPoiList(ByVal Path As String) As Boolean

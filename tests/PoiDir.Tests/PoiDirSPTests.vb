@@ -126,4 +126,40 @@ Public Class PoiDirSPTests
         Assert.True(File.Exists(Path.Combine(App.Folder, "Poi.xml")))
         Assert.Equal({"Autovelox.ov2", "Campeggi.bmp", "Campeggi.ov2", "Radar.bmp", "Radar.ov2", "Tutor.ov2"}, App.Files(App.Scaricati))
     End Sub
+
+    <Fact>
+    Public Sub S3_BouquetKeysSwitchAndSaveTheLimitHoldsAndMainGoesBack()
+        App.Reset("Tutti|Base", "Uno|Primo")
+        App.Config(maxPoi:=2)
+        For Each name As String In {"Base", "Primo", "Secondo"}
+            App.Touch(App.Scaricati, name & ".ov2")
+        Next
+        Dim saved = Function(n As Integer)
+                        Dim list As New Xml.XmlDocument
+                        list.Load(Path.Combine(App.Folder, "PoiDirList.xml"))
+                        Return list.GetElementsByTagName("Bouquet")(n).InnerText
+                    End Function
+        Dim asked = UI.Run(Sub()
+                               Dim main As PoiDirSP.frmMain = Start()
+                               main.MenuItem3.PerformClick()
+                               Dim bq As PoiDirSP.fmrBq = PoiDirSP.My.Forms.fmrBq
+                               Dim secondo As ListViewItem = bq.lvBq1.Items(2)
+                               UI.Raise(bq, "OnKeyDown", New KeyEventArgs(Keys.D1))
+                               Assert.Equal({"Primo"}, bq.lvBq1.CheckedItems.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                               secondo.Checked = True
+                               bq.lvBq1.FocusedItem = secondo
+                               UI.Raise(bq.lvBq1, "OnItemActivate", EventArgs.Empty)
+                               Assert.False(secondo.Checked)
+                               Assert.Equal("1 / 2", bq.nrf.Text)
+                               bq.txtBouquet.Text = "Primi"
+                               UI.Raise(bq, "OnKeyDown", New KeyEventArgs(Keys.D0))
+                               Assert.Equal("1PrimiPrimo", saved(1))
+                               bq.lvBq1.Items(1).Checked = True
+                               bq.MenuItem1.PerformClick()
+                               Assert.Equal("0TuttiBasePrimo", saved(0))
+                               Assert.Equal("Primi", main.lv1.Items(0).Text)
+                               Assert.Equal({main}, Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible))
+                           End Sub)
+        Assert.Equal({"Massimo 2 Pois !!"}, asked)
+    End Sub
 End Class

@@ -225,4 +225,54 @@ Public Class PoiDirTests
         Assert.Equal({"Autovelox.bmp", "Autovelox.ov2", "Tutor.ov2"}, App.Files(App.Scaricati))
         Assert.Equal({"Vecchio.bmp", "Vecchio.ov2"}, App.Files(App.Trash))
     End Sub
+
+    <Fact>
+    Public Sub P1_ABouquetShowsItsFirstFilesIconOrTheDefaultOne()
+        App.Reset("Tutti", "Uno|Primo", "Due|Secondo")
+        App.Touch(App.Scaricati, "Primo.ov2")
+        Using icon As New Bitmap(16, 16)
+            icon.Save(Path.Combine(App.Scaricati, "Primo.bmp"), Imaging.ImageFormat.Bmp)
+        End Using
+        App.Touch(App.Scaricati, "Secondo.ov2")
+        UI.Run(Sub()
+                   Dim f As PoiDir.Form1 = Start()
+                   Assert.Equal(16, f.PictureBox1.Image.Width)
+                   Assert.Equal(New Bitmap(Path.Combine(App.Folder, "default.bmp")).Width, f.PictureBox2.Image.Width)
+                   Assert.Null(f.PictureBox3.Image)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub P4_BouquetTabKeepsEditsCountsAndRefusesAPoiPastTheLimit()
+        App.Reset("Tutti|Base", "Uno|Benzinai", "Due|Benzinai Agip")
+        App.Config(maxPoi:=3)
+        For Each name As String In {"Base", "Benzinai", "Benzinai Agip", "Campeggi", "Radar"}
+            App.Touch(App.Scaricati, name & ".ov2")
+        Next
+        Dim asked = UI.Run(Sub()
+                               Dim f As PoiDir.Form1 = Start()
+                               Dim item = Function(name As String) f.ListView1.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = name)
+                               f.TabControl1.SelectedIndex = 1
+                               f.ComboBox1.SelectedIndex = 1
+                               Assert.Equal("1 / 2", f.nrf.Text)
+                               Assert.True(item("Benzinai").Checked)
+                               Assert.Equal("2", item("Benzinai Agip").SubItems(1).Text)
+                               item("Campeggi").Checked = True
+                               Assert.Equal("2 / 3", f.nrf.Text)
+                               item("Radar").Checked = True
+                               Assert.False(item("Radar").Checked)
+                               Assert.Equal("2 / 3", f.nrf.Text)
+                               f.txtBouquet.Text = "Carburante"
+                               f.ComboBox1.SelectedIndex = 2
+                               Assert.Equal({"Benzinai Agip"}, f.ListView1.CheckedItems.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                               Assert.Equal("1", item("Benzinai").SubItems(1).Text)
+                               f.TabControl1.SelectedIndex = 0
+                               Assert.Equal("Carburante", f.Button1.Text)
+                           End Sub)
+        Assert.Equal({"Massimo 3 Pois !!"}, asked)
+        Dim saved As New Xml.XmlDocument
+        saved.Load(Path.Combine(App.Folder, "PoiDirList.xml"))
+        Assert.Equal({"Benzinai", "Campeggi"}, saved.GetElementsByTagName("Bouquet")(1).ChildNodes(2).ChildNodes.Cast(Of Xml.XmlNode).Select(Function(n) n.InnerText))
+        Assert.Equal("Benzinai Agip", saved.GetElementsByTagName("Bouquet")(2).ChildNodes(2).InnerText)
+    End Sub
 End Class
