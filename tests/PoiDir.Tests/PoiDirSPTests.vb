@@ -65,6 +65,7 @@ Public Class PoiDirSPTests
                    cfg.txtUser.Text = "mario"
                    cfg.MenuItem1.PerformClick()
                    Assert.Equal(other, PoiDirSP.Module1.mTargetDir)
+                   Assert.False(cfg.Visible)
                End Sub)
         Assert.Equal({other, "mario"}, File.ReadAllLines(Path.Combine(App.Folder, "PoiDirCfg.txt")).Take(2))
         App.CloseForms()
@@ -90,6 +91,8 @@ Public Class PoiDirSPTests
                        task.MenuItem3.PerformClick()
                        Assert.Equal(2, App.Running("PoiTaskTest.exe").Count)
                        task.MenuItem4.PerformClick()
+                       task.MenuItem1.PerformClick()
+                       Assert.False(task.Visible)
                    End Sub)
             Assert.True(first.WaitForExit(5000))
             Assert.Empty(App.Running("PoiTaskTest.exe"))
@@ -120,6 +123,8 @@ Public Class PoiDirSPTests
                                    dn.cbGruppo.SelectedItem = "AllGroups"
                                    Assert.Equal(2, dn.lvPois.Items.Cast(Of ListViewItem).Where(Function(i) i.Checked).Count())
                                    dn.MenuItem4.PerformClick()
+                                   dn.MenuItem1.PerformClick()
+                                   Assert.False(dn.Visible)
                                End Sub)
             Assert.Empty(asked)
         End Using
