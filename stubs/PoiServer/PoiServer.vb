@@ -21,33 +21,40 @@ Module PoiServer
         Loop
     End Sub
 
+    ''' <summary>Answers the requests of one connection until the client closes it (HTTP/1.1 keep-alive).</summary>
     Private Sub Serve(ByVal client As TcpClient, ByVal folder As String, ByVal credentials As String)
         Using client
-            Dim stream As NetworkStream = client.GetStream()
-            Dim reader As New StreamReader(stream, Encoding.ASCII)
-            Dim request() As String = (reader.ReadLine() & "").Split(" "c)
-            Dim authorization As String = ""
-            Dim header As String = reader.ReadLine()
-            Do While Not String.IsNullOrEmpty(header)
-                If header.StartsWith("Authorization:", StringComparison.OrdinalIgnoreCase) Then authorization = header.Substring(14).Trim()
-                header = reader.ReadLine()
-            Loop
-            If request.Length < 3 Then Return
-            Dim filePath As String = Uri.UnescapeDataString(New Uri(New Uri("http://localhost/"), request(1)).AbsolutePath)
-            Dim file As String = Path.Combine(folder, filePath.TrimStart("/"c))
-            If Not filePath.Equals("/poi.xml", StringComparison.OrdinalIgnoreCase) AndAlso authorization <> credentials Then
-                Reply(stream, "401 Unauthorized", "WWW-Authenticate: Basic realm=""POI""" & vbCrLf, Encoding.ASCII.GetBytes("401 Unauthorized"))
-            ElseIf Not IO.File.Exists(file) Then
-                Reply(stream, "404 Not Found", "", Encoding.ASCII.GetBytes("404 Not Found"))
-            Else
-                Reply(stream, "200 OK", "", IO.File.ReadAllBytes(file))
-            End If
+            Try
+                Dim stream As NetworkStream = client.GetStream()
+                Dim reader As New StreamReader(stream, Encoding.ASCII)
+                Dim request() As String = (reader.ReadLine() & "").Split(" "c)
+                Do While request.Length = 3
+                    Dim authorization As String = ""
+                    Dim header As String = reader.ReadLine()
+                    Do While Not String.IsNullOrEmpty(header)
+                        If header.StartsWith("Authorization:", StringComparison.OrdinalIgnoreCase) Then authorization = header.Substring(14).Trim()
+                        header = reader.ReadLine()
+                    Loop
+                    Dim filePath As String = Uri.UnescapeDataString(New Uri(New Uri("http://localhost/"), request(1)).AbsolutePath)
+                    Dim file As String = Path.Combine(folder, filePath.TrimStart("/"c))
+                    If Not filePath.Equals("/poi.xml", StringComparison.OrdinalIgnoreCase) AndAlso authorization <> credentials Then
+                        Reply(stream, "401 Unauthorized", "WWW-Authenticate: Basic realm=""POI""" & vbCrLf, Encoding.ASCII.GetBytes("401 Unauthorized"))
+                    ElseIf Not IO.File.Exists(file) Then
+                        Reply(stream, "404 Not Found", "", Encoding.ASCII.GetBytes("404 Not Found"))
+                    Else
+                        Reply(stream, "200 OK", "", IO.File.ReadAllBytes(file))
+                    End If
+                    request = (reader.ReadLine() & "").Split(" "c)
+                Loop
+            Catch ex As IOException
+                ' The client went away.
+            End Try
         End Using
     End Sub
 
     Private Sub Reply(ByVal stream As Stream, ByVal status As String, ByVal headers As String, ByVal body() As Byte)
         Dim head() As Byte = Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & headers &
-                                                     "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                                                     "Content-Length: " & body.Length & vbCrLf & vbCrLf)
         stream.Write(head, 0, head.Length)
         stream.Write(body, 0, body.Length)
     End Sub
