@@ -118,12 +118,23 @@ Public Module App
                            {If(map, App.Map), user, password, icons, sync, maxPoi.ToString(), tomTom, last.ToString()})
     End Sub
 
-    ''' <summary>Writes a small file with the given modification time (now by default).</summary>
-    Public Sub Touch(ByVal dir As String, ByVal name As String, Optional ByVal written As Date = Nothing)
-        Dim file As String = Path.Combine(dir, name)
-        IO.File.WriteAllText(file, file)
-        If written <> Nothing Then IO.File.SetLastWriteTime(file, written)
+    ''' <summary>Writes small files, each holding its own path.</summary>
+    Public Sub Touch(ByVal dir As String, ByVal ParamArray names() As String)
+        For Each name As String In names
+            IO.File.WriteAllText(Path.Combine(dir, name), Path.Combine(dir, name))
+        Next
     End Sub
+
+    ''' <summary>Writes a small file with the given modification time.</summary>
+    Public Sub Touch(ByVal dir As String, ByVal name As String, ByVal written As Date)
+        Touch(dir, name)
+        IO.File.SetLastWriteTime(Path.Combine(dir, name), written)
+    End Sub
+
+    ''' <summary>The texts of a list's items (ListView items or strings).</summary>
+    Public Function Texts(ByVal items As IEnumerable) As String()
+        Return items.Cast(Of Object).Select(Function(i) If(TypeOf i Is ListViewItem, CType(i, ListViewItem).Text, CStr(i))).ToArray()
+    End Function
 
     Public Function Files(ByVal dir As String) As String()
         Return Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray()

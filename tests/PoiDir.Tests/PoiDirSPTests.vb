@@ -13,7 +13,7 @@ Public Class PoiDirSPTests
         UI.Run(Sub()
                    Dim main As PoiDirSP.frmMain = Start()
                    Assert.Equal({"Autovelox", "Benzinai", "Bouquet 3", "Bouquet 4", "Bouquet 5", "Bouquet 6", "Bouquet 7", "Bouquet 8"},
-                                main.lv1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                                App.Texts(main.lv1.Items))
                    Assert.Equal(Color.Tomato, main.lv1.Items(0).BackColor)
                End Sub)
     End Sub
@@ -33,9 +33,7 @@ Public Class PoiDirSPTests
     <Fact>
     Public Sub S2_ActivatingABouquetCopiesItWithBouquet0AndSyncsTheMapBack()
         App.Reset("Tutti|Base", "Uno|Primo", "Due|Secondo")
-        For Each name As String In {"Base.ov2", "Base.bmp", "Primo.ov2", "Secondo.ov2", "Secondo.bmp"}
-            App.Touch(App.Scaricati, name)
-        Next
+        App.Touch(App.Scaricati, "Base.ov2", "Base.bmp", "Primo.ov2", "Secondo.ov2", "Secondo.bmp")
         App.Touch(App.Scaricati, "Newer.ov2", Now.AddDays(-2))
         App.Touch(App.Map, "Newer.ov2", Now.AddDays(-1))
         App.Touch(App.Scaricati, "Older.ov2", Now.AddDays(-1))
@@ -136,9 +134,7 @@ Public Class PoiDirSPTests
     Public Sub S3_BouquetKeysSwitchAndSaveTheLimitHoldsAndMainGoesBack()
         App.Reset("Tutti|Base", "Uno|Primo")
         App.Config(maxPoi:=2)
-        For Each name As String In {"Base", "Primo", "Secondo"}
-            App.Touch(App.Scaricati, name & ".ov2")
-        Next
+        App.Touch(App.Scaricati, "Base.ov2", "Primo.ov2", "Secondo.ov2")
         Dim saved = Function(n As Integer)
                         Dim list As New Xml.XmlDocument
                         list.Load(Path.Combine(App.Folder, "PoiDirList.xml"))

@@ -36,9 +36,7 @@ Public Class PoiDirTests
     <Fact>
     Public Sub P5_EliminaDeletesAndCestinaMovesToTrash()
         App.Reset()
-        For Each name As String In {"A.ov2", "A.bmp", "B.ov2", "B.bmp", "C.ov2"}
-            App.Touch(App.Scaricati, name)
-        Next
+        App.Touch(App.Scaricati, "A.ov2", "A.bmp", "B.ov2", "B.bmp", "C.ov2")
         Dim asked = UI.Run(Sub()
                                Dim f As PoiDir.Form1 = Start()
                                f.TabControl1.SelectedIndex = 1
@@ -46,7 +44,7 @@ Public Class PoiDirTests
                                f.MenuItem2.PerformClick()
                                f.ListView1.Items(0).Selected = True
                                f.MenuItem3.PerformClick()
-                               Assert.Equal({"C"}, f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                               Assert.Equal({"C"}, App.Texts(f.ListView1.Items))
                            End Sub, DialogResult.Yes)
         Assert.Equal({"Vuoi Eliminare A Definitivamente ?", "Vuoi Muovere B nel Cestino ?"}, asked)
         Assert.Equal({"C.ov2"}, App.Files(App.Scaricati))
@@ -76,9 +74,7 @@ Public Class PoiDirTests
     <Fact>
     Public Sub P8_CestinoMovesAndDeletesTheCheckedItems()
         App.Reset()
-        For Each name As String In {"A.ov2", "A.bmp", "B.ov2", "C.ov2"}
-            App.Touch(App.Trash, name)
-        Next
+        App.Touch(App.Trash, "A.ov2", "A.bmp", "B.ov2", "C.ov2")
         UI.Run(Sub()
                    Dim f As PoiDir.Form1 = Start()
                    f.TabControl1.SelectedIndex = 4
@@ -86,10 +82,10 @@ Public Class PoiDirTests
                    f.lvTrash.Items(0).Checked = True
                    f.btTrMove.PerformClick()
                    Assert.Equal({"A.bmp", "A.ov2"}, App.Files(App.Scaricati))
-                   Assert.Equal({"B", "C"}, f.lvTrash.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                   Assert.Equal({"B", "C"}, App.Texts(f.lvTrash.Items))
                    f.lvTrash.Items(1).Checked = True
                    f.btTrElimina.PerformClick()
-                   Assert.Equal({"B"}, f.lvTrash.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                   Assert.Equal({"B"}, App.Texts(f.lvTrash.Items))
                End Sub)
         Assert.Equal({"B.ov2"}, App.Files(App.Trash))
     End Sub
@@ -111,9 +107,7 @@ Public Class PoiDirTests
     Public Sub P3_ButtonCopiesItsBouquetWithBouquet0AndStartsTomTom()
         App.Reset("Tutti|Base", "Uno|Primo", "Due|Secondo")
         App.Config(tomTom:=Path.Combine(App.Folder, "TomTom"))
-        For Each name As String In {"Base.ov2", "Base.bmp", "Primo.ov2", "Secondo.ov2", "Secondo.bmp"}
-            App.Touch(App.Scaricati, name)
-        Next
+        App.Touch(App.Scaricati, "Base.ov2", "Base.bmp", "Primo.ov2", "Secondo.ov2", "Secondo.bmp")
         App.Touch(App.Map, "Primo.ov2")
         Dim f As PoiDir.Form1 = Nothing
         Dim asked = UI.Run(Sub()
@@ -143,10 +137,6 @@ Public Class PoiDirTests
         Assert.Equal({"Cartella Mappa non Trovata, Controllare Config !"}, asked)
     End Sub
 
-    Private Shared Function Texts(ByVal items As IEnumerable) As String()
-        Return items.Cast(Of Object).Select(Function(i) If(TypeOf i Is ListViewItem, CType(i, ListViewItem).Text, CStr(i))).ToArray()
-    End Function
-
     <Fact>
     Public Sub P6_ScaricaListaPoiSavesPoiXmlAndFillsMappaAndGruppo()
         App.Reset()
@@ -155,8 +145,8 @@ Public Class PoiDirTests
                        Dim f As PoiDir.Form1 = Start()
                        f.TabControl1.SelectedIndex = 2
                        f.dlGetList.PerformClick()
-                       Assert.Equal({"Italia", "Europa"}, Texts(f.cbMappa.Items))
-                       Assert.Equal({"Selezionare", "Aggiorna POI", "Nuovi POI", "Sicurezza", "Carburante", "Tutti i POI"}, Texts(f.cbGruppo.Items))
+                       Assert.Equal({"Italia", "Europa"}, App.Texts(f.cbMappa.Items))
+                       Assert.Equal({"Selezionare", "Aggiorna POI", "Nuovi POI", "Sicurezza", "Carburante", "Tutti i POI"}, App.Texts(f.cbGruppo.Items))
                    End Sub)
         End Using
         Dim saved As New Xml.XmlDocument
@@ -212,14 +202,12 @@ Public Class PoiDirTests
     Public Sub P5_PuliziaMovesTheFilesThatPoiXmlDoesNotListToTrash()
         App.Reset()
         Server.CopyList()
-        For Each name As String In {"Autovelox.ov2", "Autovelox.bmp", "Vecchio.ov2", "Vecchio.bmp", "Tutor.ov2"}
-            App.Touch(App.Scaricati, name)
-        Next
+        App.Touch(App.Scaricati, "Autovelox.ov2", "Autovelox.bmp", "Vecchio.ov2", "Vecchio.bmp", "Tutor.ov2")
         Dim asked = UI.Run(Sub()
                                Dim f As PoiDir.Form1 = Start()
                                f.TabControl1.SelectedIndex = 1
                                f.MenuItem7.PerformClick()
-                               Assert.Equal({"Autovelox", "Tutor"}, Texts(f.ListView1.Items))
+                               Assert.Equal({"Autovelox", "Tutor"}, App.Texts(f.ListView1.Items))
                            End Sub, DialogResult.Yes)
         Assert.Equal({"Pulizia PoiScaricati, Esegui ?"}, asked)
         Assert.Equal({"Autovelox.bmp", "Autovelox.ov2", "Tutor.ov2"}, App.Files(App.Scaricati))
@@ -246,9 +234,7 @@ Public Class PoiDirTests
     Public Sub P4_BouquetTabKeepsEditsCountsAndRefusesAPoiPastTheLimit()
         App.Reset("Tutti|Base", "Uno|Benzinai", "Due|Benzinai Agip")
         App.Config(maxPoi:=3)
-        For Each name As String In {"Base", "Benzinai", "Benzinai Agip", "Campeggi", "Radar"}
-            App.Touch(App.Scaricati, name & ".ov2")
-        Next
+        App.Touch(App.Scaricati, "Base.ov2", "Benzinai.ov2", "Benzinai Agip.ov2", "Campeggi.ov2", "Radar.ov2")
         Dim asked = UI.Run(Sub()
                                Dim f As PoiDir.Form1 = Start()
                                Dim item = Function(name As String) f.ListView1.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = name)
