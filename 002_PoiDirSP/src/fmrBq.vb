@@ -161,7 +161,8 @@ Public Class fmrBq
         End If
         If e.KeyCode = Keys.Return Then
         End If
-        ' KeyPreview lets digit keys 0 to 8 switch bouquets from any control.
+        ' KeyPreview lets digit keys 0 to 8 switch bouquets; in the name box they are typed.
+        If txtBouquet.Focused Then Exit Sub
         If e.KeyCode = Keys.D1 Then
             SetBouqet(1)
         End If

@@ -48,6 +48,7 @@ Partial Public Class frmMain
     Public Sub SetButtons()
         Dim XmlN As System.Xml.XmlNode
         Dim n As Int32 = 0
+        Dim nBq As Int32 = 0
         Dim sItem As Windows.Forms.ListViewItem
 
         lv1.Items.Clear()
@@ -58,6 +59,7 @@ Partial Public Class frmMain
             ' the third holds the category names.
             If Not (XmlN.ChildNodes.Item(0).InnerText = "0") Then
                 sItem = New Windows.Forms.ListViewItem(XmlN.ChildNodes.Item(1).InnerText)
+                sItem.Tag = nBq
 
                 ' Colours follow the position among shown items, not among Bouquet elements; a
                 ' ninth shown item and later ones keep the default colour.
@@ -83,6 +85,7 @@ Partial Public Class frmMain
                 lv1.Items.Add(sItem)
                 n += 1
             End If
+            nBq += 1
         Next
 
     End Sub
@@ -99,11 +102,11 @@ Partial Public Class frmMain
 
     End Sub
     ''' <summary>
-    ''' List position plus one gives the Bouquet index, because the first Bouquet element is the
+    ''' Each item's Tag holds the index of its Bouquet element; the first Bouquet element is the
     ''' base group that XCopy copies on every selection.
     ''' </summary>
     Private Sub lv1_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles lv1.ItemActivate
-        XCopy(lv1.FocusedItem.Index + 1)
+        XCopy(lv1.FocusedItem.Tag)
     End Sub
     Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         fmrBq.GetFileList()

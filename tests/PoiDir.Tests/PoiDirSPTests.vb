@@ -48,6 +48,14 @@ Public Class PoiDirSPTests
         Assert.Equal({"Base.bmp", "Base.ov2", "Secondo.bmp", "Secondo.ov2"}, App.Files(App.Map))
         Assert.Equal(Path.Combine(App.Map, "Newer.ov2"), File.ReadAllText(Path.Combine(App.Scaricati, "Newer.ov2")))
         Assert.Equal(Path.Combine(App.Scaricati, "Older.ov2"), File.ReadAllText(Path.Combine(App.Scaricati, "Older.ov2")))
+        UI.Run(Sub()
+                   Dim main As PoiDirSP.frmMain = PoiDirSP.My.Forms.frmMain
+                   PoiDirSP.Module1.XmlList.GetElementsByTagName("Numero")(2).InnerText = "0"
+                   main.SetButtons()
+                   main.lv1.FocusedItem = main.lv1.Items(1)
+                   UI.Raise(main.lv1, "OnItemActivate", EventArgs.Empty)
+               End Sub)
+        Assert.Equal({"Base.bmp", "Base.ov2"}, App.Files(App.Map))
     End Sub
 
     <Fact>
@@ -145,6 +153,7 @@ Public Class PoiDirSPTests
                                main.MenuItem3.PerformClick()
                                Dim bq As PoiDirSP.fmrBq = PoiDirSP.My.Forms.fmrBq
                                Dim secondo As ListViewItem = bq.lvBq1.Items(2)
+                               bq.MenuItem4.PerformClick()
                                UI.Raise(bq, "OnKeyDown", New KeyEventArgs(Keys.D1))
                                Assert.Equal({"Primo"}, bq.lvBq1.CheckedItems.Cast(Of ListViewItem).Select(Function(i) i.Text))
                                secondo.Checked = True
@@ -152,7 +161,11 @@ Public Class PoiDirSPTests
                                UI.Raise(bq.lvBq1, "OnItemActivate", EventArgs.Empty)
                                Assert.False(secondo.Checked)
                                Assert.Equal("1 / 2", bq.nrf.Text)
+                               bq.MenuItem3.PerformClick()
                                bq.txtBouquet.Text = "Primi"
+                               UI.Raise(bq, "OnKeyDown", New KeyEventArgs(Keys.D2))
+                               Assert.Equal("Primi", bq.txtBouquet.Text)
+                               bq.MenuItem4.PerformClick()
                                UI.Raise(bq, "OnKeyDown", New KeyEventArgs(Keys.D0))
                                Assert.Equal("1PrimiPrimo", saved(1))
                                bq.lvBq1.Items(1).Checked = True
