@@ -208,19 +208,19 @@ Partial Public Class frmDnload
         Dim FullPath As String = GetAppPath() & "\PoiScaricati\" + Path.GetFileName(URL)
 
         Try
-            If File.Exists(FullPath) Then
-                File.Delete(FullPath)
-            End If
-        Catch
-            'Nessuna azione se il file è già stato eliminato
-        End Try
-        Try
             fsRequest = WebRequest.Create(URL)
             fsRequest.Method = "GET"
             fsRequest.Credentials = New NetworkCredential(frmCfg.txtUser.Text, frmCfg.txtPasswd.Text)
             fsResponse = fsRequest.GetResponse()
 
             If fsResponse.StatusCode = HttpStatusCode.OK Then
+                Try
+                    If File.Exists(FullPath) Then
+                        File.Delete(FullPath)
+                    End If
+                Catch
+                    'Nessuna azione se il file è già stato eliminato
+                End Try
                 fsFile = New FileStream(FullPath, FileMode.Create)
                 fsStream = fsResponse.GetResponseStream()
                 ByteRead = fsStream.Read(ByteArray, 0, ByteArray.Length)
@@ -233,6 +233,8 @@ Partial Public Class frmDnload
                 fsFile.Close()
             End If
         Catch ex As Exception
+            If fsFile IsNot Nothing Then fsFile.Close()
+            If fsResponse IsNot Nothing Then fsResponse.Close()
             MsgBox("Problemi nel Download del file: " + FullPath)
         End Try
     End Sub

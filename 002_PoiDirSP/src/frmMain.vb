@@ -34,6 +34,7 @@ Partial Public Class frmMain
 
         Try
             XmlList.Load(Path)
+            bRet = True
         Catch ex As Exception
             bRet = False
         End Try
@@ -234,7 +235,7 @@ Partial Public Class frmMain
                 System.IO.File.Delete(xFil)
 
                 ' The .bmp follows the sync decision made for its .ov2.
-                xFil = Replace(xFil, ".ov2", ".bmp")
+                xFil = Replace(xFil, ".ov2", ".bmp", Compare:=CompareMethod.Text)
 
                 If System.IO.File.Exists(xFil) Then
                     xNom = Path.GetFileName(xFil)
