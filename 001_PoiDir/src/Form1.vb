@@ -462,7 +462,7 @@ Public Class Form1
                     File.Copy(mMapName & mFileName, mDirTrash & mFileName, True)
                 End If
                 File.Delete(sFile)
-                sFile = Replace(sFile, ".ov2", ".bmp")
+                sFile = Replace(sFile, ".ov2", ".bmp", Compare:=CompareMethod.Text)
                 If File.Exists(sFile) Then
                     mFileName = Path.GetFileName(sFile)
                     If bCopy = True Then
@@ -746,16 +746,6 @@ Public Class Form1
         FileDestination = GetAppPath() + "\PoiScaricati\" + Path.GetFileName(URL)
 
         Try
-
-            If File.Exists(FileDestination) Then
-                File.Delete(FileDestination)
-            End If
-
-        Catch
-
-        End Try
-
-        Try
             HWR = CType(WebRequest.Create(URL), HttpWebRequest)
             HWR.Method = "GET"
             HWR.Credentials = New NetworkCredential(txtUser.Text, txtPasswd.Text)
@@ -764,6 +754,15 @@ Public Class Form1
 
             If HWRes.StatusCode = 200 Then
                 ' If successful
+                Try
+
+                    If File.Exists(FileDestination) Then
+                        File.Delete(FileDestination)
+                    End If
+
+                Catch
+
+                End Try
                 FileStream = New FileStream(FileDestination, FileMode.Create)
                 DataStream = HWRes.GetResponseStream()
                 BytesRead = DataStream.Read(ReadBuff, 0, ReadBuff.Length)
@@ -779,6 +778,8 @@ Public Class Form1
 
 
         Catch ex As Exception
+            If FileStream IsNot Nothing Then FileStream.Close()
+            If HWRes IsNot Nothing Then HWRes.Close()
             MsgBox("Problemi nel Download del file: " & FileDestination)
         End Try
     End Sub
@@ -942,7 +943,7 @@ Public Class Form1
                         Line = sr.ReadLine
                         If Line Is Nothing Then Exit Do
                         If Mid(Line, 1, 1) <> "'" Then
-                            If Mid(Line, 1) = "[" Then
+                            If Mid(Line, 1, 1) = "[" Then
                                 Exit Do
                             Else
                                 If UCase(Mid(Line, 1, 6)) = "SFONDO" Then
@@ -1030,11 +1031,12 @@ Public Class Form1
                         End If
                     Loop
             End Select
+            sr.Close()
             l = True
         Catch ex As Exception
             l = False
         End Try
-
+        Return l
     End Function
 
 
