@@ -345,7 +345,7 @@ Public Class Form1
 
         i = CheckedCount()
         If (i + nTot) > txtMaxPoi.Text Then
-            e.Item.Checked = 0
+            e.Item.Checked = False
             i = i - 1
             MsgBox("Massimo " & txtMaxPoi.Text & " Pois !!")
         End If
@@ -752,7 +752,7 @@ Public Class Form1
 
             HWRes = CType(HWR.GetResponse(), HttpWebResponse)
 
-            If HWRes.StatusCode = 200 Then
+            If HWRes.StatusCode = HttpStatusCode.OK Then
                 ' If successful
                 Try
 
