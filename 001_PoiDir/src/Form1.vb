@@ -77,8 +77,7 @@ Public Class Form1
         '----Splash
         Splash.Size = New Size(240, 320)
         Try
-            Dim bm As New Bitmap(Path.Combine(GetAppPath(), "Splash.jpg"))
-            Splash.Image = CType(bm, Image)
+            Splash.Image = New Bitmap(Path.Combine(GetAppPath(), "Splash.jpg"))
         Catch
         End Try
         Me.Update()
@@ -125,12 +124,10 @@ Public Class Form1
                 arButtons(occ.ChildNodes(0).InnerText).Text = occ.ChildNodes(1).InnerText
                 If occ.ChildNodes(2).ChildNodes.Count > 0 Then
                     Try
-                        Dim bm As New Bitmap(Path.Combine(GetAppPath(), "PoiScaricati", occ.ChildNodes(2).ChildNodes(0).InnerText + ".bmp"))
-                        arIcons(occ.ChildNodes(0).InnerText).Image = CType(bm, Image)
+                        arIcons(occ.ChildNodes(0).InnerText).Image = New Bitmap(Path.Combine(GetAppPath(), "PoiScaricati", occ.ChildNodes(2).ChildNodes(0).InnerText + ".bmp"))
                     Catch ex As Exception
                         Try
-                            Dim bm As New Bitmap(Path.Combine(GetAppPath(), "default.bmp"))
-                            arIcons(occ.ChildNodes(0).InnerText).Image = CType(bm, Image)
+                            arIcons(occ.ChildNodes(0).InnerText).Image = New Bitmap(Path.Combine(GetAppPath(), "default.bmp"))
                         Catch
                         End Try
                     End Try
@@ -194,7 +191,6 @@ Public Class Form1
     End Function
 
     Function GetAppPath() As String
-        GetAppPath = String.Empty
         GetAppPath = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
     End Function
 
@@ -938,7 +934,7 @@ Public Class Form1
             Loop Until Mid(Line, 1, 1) <> "'"
 
             Select Case Line
-                Case UCase(Trim("[tab1]"))
+                Case "[TAB1]"
                     Do
                         Line = sr.ReadLine
                         If Line Is Nothing Then Exit Do

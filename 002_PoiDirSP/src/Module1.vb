@@ -42,11 +42,9 @@ Module Module1
 
 #Region " Funzioni varie "
     Public Function GetAppPath() As String
-        Dim s As String = String.Empty
         ' GetDirectoryName returns no trailing separator, so callers add "\" before each file
         ' name.
-        s = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
-        Return s
+        Return System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
     End Function
 #End Region
 

@@ -11,8 +11,7 @@ Public Class frmCfg
     Function LoadData(ByVal Path As String) As Boolean
         Dim ret As Boolean = False
         Try
-            Dim FILE_NAME As String = Path
-            Dim sr As New System.IO.StreamReader(FILE_NAME, System.Text.Encoding.Default)
+            Dim sr As New System.IO.StreamReader(Path, System.Text.Encoding.Default)
             'input da file
             txtTarget.Text = sr.ReadLine()
             txtUser.Text = sr.ReadLine
@@ -36,10 +35,9 @@ Public Class frmCfg
     Function SaveData(ByVal Path As String) As Boolean
         Dim Ret As Boolean = False
         Try
-            Dim FILE_NAME As String = Path
             Dim sw As System.IO.StreamWriter
             ' False overwrites the whole file rather than appending to it.
-            sw = New System.IO.StreamWriter(FILE_NAME, False, System.Text.Encoding.Default)
+            sw = New System.IO.StreamWriter(Path, False, System.Text.Encoding.Default)
             ' Lines are written in the same order LoadData reads them. Changing one order without
             ' the other shifts every setting.
             sw.WriteLine(txtTarget.Text)

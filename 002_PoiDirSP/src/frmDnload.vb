@@ -94,7 +94,7 @@ Partial Public Class frmDnload
     End Sub
 
     Private Sub FillDlPoiList()
-        Dim Nrec As String, DataPoi As String, NamePoi As String, URL As String, Mapn As String, Group As String
+        Dim DataPoi As String, NamePoi As String, URL As String, Mapn As String, Group As String
         Dim IstPoi As ListViewItem, x As Integer, i As Integer
         Dim AutoSelect As Boolean = False, AllGroup As Boolean = False
         Dim NodoPoi As System.Xml.XmlNodeList

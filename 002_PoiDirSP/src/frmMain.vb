@@ -209,7 +209,7 @@ Partial Public Class frmMain
                     ' Equal or newer local copies are kept and the map file is just deleted.
                     If oFil1.LastWriteTime < oFil.LastWriteTime Then
                         If Not (My.Forms.frmCfg.cbSync.Text = "Automatica") Then
-                            Dim rs As New DialogResult
+                            Dim rs As DialogResult
                             rs = MessageBox.Show("La Categoria in Mappa e' piu' Recente, Vuoi Sovrascrivere quella in PoiScaricati ?", "Sincronizza", System.Windows.Forms.MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
 
                             If rs = Windows.Forms.DialogResult.Yes Then
