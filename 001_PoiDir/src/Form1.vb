@@ -370,7 +370,7 @@ Public Class Form1
         SaveData(GetAppPath() + "\PoiDirCfg.txt")
         z = mTargetDir + "\"
 
-        Dim CurrentDirectory = GetAppPath() + "\PoiScaricati\"
+        Dim DirScaric = GetAppPath() + "\PoiScaricati\"
         If Directory.Exists(mTargetDir) Then
 
             CheckTTN()
@@ -383,8 +383,8 @@ Public Class Form1
             For i = 0 To x - 1
                 y = Occ.ChildNodes(2).ChildNodes.Item(i).InnerText
                 Try
-                    File.Copy(CurrentDirectory & y & ".ov2", z & y & ".ov2")
-                    File.Copy(CurrentDirectory & y & ".bmp", z & y & ".bmp")
+                    File.Copy(DirScaric & y & ".ov2", z & y & ".ov2")
+                    File.Copy(DirScaric & y & ".bmp", z & y & ".bmp")
                 Catch ex As Exception
                 End Try
             Next
@@ -394,8 +394,8 @@ Public Class Form1
             For i = 0 To x - 1
                 y = Occ.ChildNodes(2).ChildNodes.Item(i).InnerText
                 Try
-                    File.Copy(CurrentDirectory & y & ".ov2", z & y & ".ov2")
-                    File.Copy(CurrentDirectory & y & ".bmp", z & y & ".bmp")
+                    File.Copy(DirScaric & y & ".ov2", z & y & ".ov2")
+                    File.Copy(DirScaric & y & ".bmp", z & y & ".bmp")
                 Catch ex As Exception
                 End Try
             Next
@@ -411,7 +411,7 @@ Public Class Form1
         Dim xSuccess As Boolean = True
         Dim bCopy As Boolean = False
         Dim mMapName As String = mTargetDir + "\"
-        Dim mDirTrash As String = GetAppPath() + "\PoiScaricati\"
+        Dim mDirScaric As String = GetAppPath() + "\PoiScaricati\"
         Dim mFileName As String
 
         Cursor.Current = Cursors.WaitCursor
@@ -429,8 +429,8 @@ Public Class Form1
                 DtMappa.Text = n.LastWriteTime
                 DtPoiS.Text = ""
                 Me.Update()
-                If File.Exists(mDirTrash & n.Name) Then
-                    Dim t As New FileInfo(mDirTrash & n.Name)
+                If File.Exists(mDirScaric & n.Name) Then
+                    Dim t As New FileInfo(mDirScaric & n.Name)
                     DtPoiS.Text = t.LastWriteTime
                     Me.Update()
                     If t.LastWriteTime < n.LastWriteTime Then
@@ -455,14 +455,14 @@ Public Class Form1
                     bCopy = True
                 End If
                 If bCopy = True Then
-                    File.Copy(mMapName & mFileName, mDirTrash & mFileName, True)
+                    File.Copy(mMapName & mFileName, mDirScaric & mFileName, True)
                 End If
                 File.Delete(sFile)
                 sFile = Replace(sFile, ".ov2", ".bmp", Compare:=CompareMethod.Text)
                 If File.Exists(sFile) Then
                     mFileName = Path.GetFileName(sFile)
                     If bCopy = True Then
-                        File.Copy(mMapName & mFileName, mDirTrash & mFileName, True)
+                        File.Copy(mMapName & mFileName, mDirScaric & mFileName, True)
                     End If
                     File.Delete(sFile)
                 End If
@@ -478,35 +478,35 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Xcopy(1)
+        XCopy(1)
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Xcopy(2)
+        XCopy(2)
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Xcopy(3)
+        XCopy(3)
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Xcopy(4)
+        XCopy(4)
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        Xcopy(5)
+        XCopy(5)
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
-        Xcopy(6)
+        XCopy(6)
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        Xcopy(7)
+        XCopy(7)
     End Sub
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        Xcopy(8)
+        XCopy(8)
     End Sub
 
 
