@@ -33,7 +33,7 @@ Public Class fmrBq
         Cursor.Current = Cursors.Default
     End Sub
 
-    Public Sub SetBouqet(ByVal bq As Integer)
+    Public Sub SetBouquet(ByVal bq As Integer)
         ' The current bouquet is saved before switching; a negative number skips the save and
         ' opens bouquet 0.
         If bq >= 0 Then
@@ -164,28 +164,28 @@ Public Class fmrBq
         ' KeyPreview lets digit keys 0 to 8 switch bouquets; in the name box they are typed.
         If txtBouquet.Focused Then Exit Sub
         If e.KeyCode = Keys.D1 Then
-            SetBouqet(1)
+            SetBouquet(1)
         End If
         If e.KeyCode = Keys.D2 Then
-            SetBouqet(2)
+            SetBouquet(2)
         End If
         If e.KeyCode = Keys.D3 Then
-            SetBouqet(3)
+            SetBouquet(3)
         End If
         If e.KeyCode = Keys.D4 Then
-            SetBouqet(4)
+            SetBouquet(4)
         End If
         If e.KeyCode = Keys.D5 Then
-            SetBouqet(5)
+            SetBouquet(5)
         End If
         If e.KeyCode = Keys.D6 Then
-            SetBouqet(6)
+            SetBouquet(6)
         End If
         If e.KeyCode = Keys.D7 Then
-            SetBouqet(7)
+            SetBouquet(7)
         End If
         If e.KeyCode = Keys.D8 Then
-            SetBouqet(8)
+            SetBouquet(8)
         End If
         If e.KeyCode = Keys.D9 Then
         End If
@@ -193,7 +193,7 @@ Public Class fmrBq
 
         End If
         If e.KeyCode = Keys.D0 Then
-            SetBouqet(0)
+            SetBouquet(0)
         End If
         If e.KeyCode = Keys.F9 Then
 

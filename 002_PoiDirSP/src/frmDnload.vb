@@ -38,8 +38,8 @@ Partial Public Class frmDnload
     End Function
 
     Private Sub FillDlMappa()
-        Dim x As Integer, i As Integer, p As String, uc As String = "*"
-        Dim ydl As New ArrayList
+        Dim x As Integer, i As Integer, p As String, p_prec As String = "*"
+        Dim arMap As New ArrayList
         Dim NodoPoi As System.Xml.XmlNodeList
 
         Cursor.Current = Cursors.WaitCursor
@@ -50,25 +50,25 @@ Partial Public Class frmDnload
         NodoPoi = XmlPoiList.GetElementsByTagName("poi")
         For x = 0 To i - 1
             p = NodoPoi.Item(x).ChildNodes(4).InnerText
-            If p <> uc Then
-                ydl.Add(p)
-                uc = p
+            If p <> p_prec Then
+                arMap.Add(p)
+                p_prec = p
             End If
         Next
-        cbMappa.DataSource = ydl
+        cbMappa.DataSource = arMap
 
         Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub FillDlGruppo()
-        Dim x As Integer, i As Integer, p As String, uc As String = "*"
-        Dim ydl As New ArrayList
+        Dim x As Integer, i As Integer, p As String, p_prec As String = "*"
+        Dim arGr As New ArrayList
         Dim NodoPoi As System.Xml.XmlNodeList
 
         Cursor.Current = Cursors.WaitCursor
 
-        ydl.Add("Selezionare")
-        ydl.Add("AutoSelect")
+        arGr.Add("Selezionare")
+        arGr.Add("AutoSelect")
 
         i = XmlPoiList.GetElementsByTagName("poi").Count
         NodoPoi = XmlPoiList.GetElementsByTagName("poi")
@@ -78,23 +78,23 @@ Partial Public Class frmDnload
             p = NodoPoi.Item(x).ChildNodes(4).InnerText
             If p = cbMappa.Text Then
                 p = NodoPoi.Item(x).ChildNodes(0).InnerText
-                If p <> uc Then
-                    ydl.Add(p)
-                    uc = p
+                If p <> p_prec Then
+                    arGr.Add(p)
+                    p_prec = p
                 End If
             End If
 
         Next
 
-        ydl.Add("AllGroups")
+        arGr.Add("AllGroups")
 
-        cbGruppo.DataSource = ydl
+        cbGruppo.DataSource = arGr
 
         Cursor.Current = Cursors.Default
     End Sub
 
     Private Sub FillDlPoiList()
-        Dim DataPoi As String, NamePoi As String, URL As String, Mapn As String, Group As String
+        Dim DataPoi As String, NamePoi As String, DescPoi As String, Mapn As String, Group As String
         Dim IstPoi As ListViewItem, x As Integer, i As Integer
         Dim AutoSelect As Boolean = False, AllGroup As Boolean = False
         Dim NodoPoi As System.Xml.XmlNodeList
@@ -114,8 +114,8 @@ Partial Public Class frmDnload
 
                 Group = NodoPoi.Item(x).ChildNodes(0).InnerText
                 Mapn = NodoPoi.Item(x).ChildNodes(4).InnerText
-                URL = NodoPoi.Item(x).ChildNodes(1).InnerText
-                DataPoi = URL.Substring(URL.Length - 10, 10)
+                DescPoi = NodoPoi.Item(x).ChildNodes(1).InnerText
+                DataPoi = DescPoi.Substring(DescPoi.Length - 10, 10)
                 NamePoi = NodoPoi.Item(x).ChildNodes(3).InnerText
                 NamePoi = Replace(NamePoi.Substring(NamePoi.LastIndexOf("/") + 1), "?u=%Username%&p=%Password%", "")
                 If Mapn = cbMappa.Text Then

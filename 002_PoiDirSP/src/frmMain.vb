@@ -111,7 +111,7 @@ Partial Public Class frmMain
     End Sub
     Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         fmrBq.GetFileList()
-        fmrBq.SetBouqet(-1)
+        fmrBq.SetBouquet(-1)
         fmrBq.Show()
     End Sub
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
